@@ -15,8 +15,8 @@ Public Class Form1
 
         On Error GoTo Err
 
-        Dim TmpAppPath As String = Application.StartupPath & "\Temp\ResizeSrc.tmp"
-        Dim TmpAppPathDest As String = Application.StartupPath & "\Temp\ResizeDest.tmp"
+        Dim TmpAppPath As String = Path.Combine(Application.StartupPath, "Temp", "ResizeSrc.tmp")
+        Dim TmpAppPathDest As String = Path.Combine(Application.StartupPath, "Temp", "ResizeDest.tmp")
 
         Dim g As Graphics
         Dim Bmp As Image
