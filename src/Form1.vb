@@ -105,6 +105,8 @@ Public Class Form1
 
         Return 0
 Err:
+        ' Releases the source on an unknown format or a failed save; a second Dispose does nothing.
+        If Not Bmp Is Nothing Then Bmp.Dispose()
         Return 1
     End Function
 
