@@ -20,14 +20,11 @@ Public Class Form1
 
         Dim g As Graphics
         Dim Bmp As Image
-        Dim SaveFlag As Boolean
 
         Bmp = New Bitmap(TmpAppPath)
 
         ' Both sizes zero means no resizing: the source is only re-encoded into the chosen format.
-        If DestW = 0 And DestH = 0 Then : SaveFlag = True : End If
-
-        If SaveFlag = True Then
+        If DestW = 0 And DestH = 0 Then
             ' Option Compare Text makes these matches case-insensitive.
             Select Case SaveFormat
                 Case "Bmp"
